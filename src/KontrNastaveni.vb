@@ -4,7 +4,7 @@ Public Class KontrNastaveni
     ''' is reported per call. odkud 1 adds the template checks against the loaded grid, and odkud 2
     ''' skips the file and import-format checks.
     ''' </summary>
-    Public Function b(ByRef hlaska As String, odkud As Integer) As Boolean
+    Public Function KontrNastavData(ByRef hlaska As String, odkud As Integer) As Boolean
         'tato funkce se používá před převodem dat a obsahuje kontroly podmínek pro aktualizaci karet!
         With Hlavni
             'kontolovat se budou pouze proměnné, které jsou důležité pro funkčnost aplikace!

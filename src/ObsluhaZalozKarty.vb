@@ -261,7 +261,7 @@ Public Class ObsluhaZalozKarty
         ' The update after card creation always runs with bDejZas set to True.
         bDejZas = True
         With Hlavni
-            If kontrNast.b(chyba2, 1) And chyba = "" Then
+            If kontrNast.KontrNastavData(chyba2, 1) And chyba = "" Then
 
                 ' At least one of the Kod, EAN or name columns must be mapped. This is checked
                 ' only after the cards have been created.

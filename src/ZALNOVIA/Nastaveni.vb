@@ -1,0 +1,95 @@
+Namespace Global.ZALNOVIA
+    ''' <summary>
+    ''' Nastavení programu: hodnoty nastav.txt a dvě hesla v nastav.ini. Ostatní hodnoty
+    ''' nastav.ini (licence zákazníka) se zapíší zpět tak, jak byly přečteny. Zavření hlásí
+    ''' CloseForm.
+    ''' </summary>
+    Public Class Nastaveni
+        Inherits Form
+
+        Public Event CloseForm()
+        Public ReadOnly TBPathPohoda, TBDatabase, TBNameUziv, TBServerName, TBNameAdmin As New TextBox With {.Width = 300}
+        Public ReadOnly TBPassUziv, TBPassAdmin As New TextBox With {.Width = 300, .UseSystemPasswordChar = True}
+        Public ReadOnly ChBNotMicrosoftPass As New CheckBox With {.Text = "Přihlášení k SQL jménem a heslem (ne přes Windows)", .AutoSize = True}
+        Public ReadOnly ChBBezZalohy As New CheckBox With {.Text = "Bez zálohy", .AutoSize = True}
+        Private ReadOnly BPathPohoda As New Button With {.Text = "..."}
+        Private ReadOnly BUlozit As New Button With {.Text = "Uložit"}
+        Private ReadOnly BStorno As New Button With {.Text = "Storno", .DialogResult = DialogResult.Cancel}
+        Private ReadOnly TLPPohoda, TLPSql, TLPZaloha As New TableLayoutPanel With {.ColumnCount = 2, .AutoSize = True, .Dock = DockStyle.Top}
+
+        Public Sub New()
+            Text = "Nastavení"
+            StartPosition = FormStartPosition.CenterScreen
+            FormBorderStyle = FormBorderStyle.FixedDialog
+            AutoSize = True
+            Pridej(TLPPohoda, "Adresář SW Pohoda", TBPathPohoda, BPathPohoda)
+            Pridej(TLPPohoda, "Databáze", TBDatabase)
+            Pridej(TLPPohoda, "Uživatel Pohody", TBNameUziv)
+            Pridej(TLPPohoda, "Heslo uživatele", TBPassUziv)
+            Pridej(TLPSql, "SQL server", TBServerName)
+            Pridej(TLPSql, "Správce SQL", TBNameAdmin)
+            Pridej(TLPSql, "Heslo správce SQL", TBPassAdmin)
+            Pridej(TLPSql, "", ChBNotMicrosoftPass)
+            Pridej(TLPZaloha, "", ChBBezZalohy)
+            Pridej(TLPZaloha, "", BUlozit, BStorno)
+            Controls.AddRange({TLPZaloha, TLPSql, TLPPohoda})
+            AcceptButton = BUlozit
+            CancelButton = BStorno
+            AddHandler BUlozit.Click, AddressOf BUlozit_Click
+            AddHandler BPathPohoda.Click, AddressOf BPathPohoda_Click
+        End Sub
+
+        Private Sub Pridej(tabulka As TableLayoutPanel, popis As String, ParamArray prvky() As Control)
+            Dim radek As New FlowLayoutPanel With {.AutoSize = True}
+            radek.Controls.AddRange(prvky)
+            tabulka.Controls.Add(New Label With {.Text = popis, .AutoSize = True, .Anchor = AnchorStyles.Left})
+            tabulka.Controls.Add(radek)
+        End Sub
+
+        ''' <summary>
+        ''' Modálně ukáže části nastavení: Pohodu, SQL server (jen bez SkrytSQL) a zálohu.
+        ''' </summary>
+        Public Sub ShowIn(pohoda As Boolean, sql As Boolean, zaloha As Boolean)
+            Dim fWork As New PJK.FileWork
+            Dim zpracNast As New PJK.ZpracNast
+            Dim nast() As String = zpracNast.LoadNast("nastav.txt")
+            Dim ini() As String = zpracNast.LoadIni(False)
+            TBPathPohoda.Text = fWork.Get_value(nast, 0)
+            TBServerName.Text = fWork.Get_value(nast, 1)
+            TBDatabase.Text = fWork.Get_value(nast, 2)
+            TBNameAdmin.Text = fWork.Get_value(nast, 3)
+            TBNameUziv.Text = fWork.Get_value(nast, 4)
+            ChBNotMicrosoftPass.Checked = fWork.Get_value(nast, 5, False)
+            ChBBezZalohy.Checked = fWork.Get_value(nast, 6, False)
+            TBPassAdmin.Text = fWork.Get_value(ini, 1)
+            TBPassUziv.Text = fWork.Get_value(ini, 2)
+            TLPSql.Visible = sql And Not fWork.Get_value(ini, 6, True)
+            TLPPohoda.Visible = pohoda
+            ChBBezZalohy.Visible = zaloha
+            ShowDialog()
+        End Sub
+
+        Private Sub BPathPohoda_Click(sender As Object, e As EventArgs)
+            Using FBD As New FolderBrowserDialog With {.SelectedPath = TBPathPohoda.Text}
+                If FBD.ShowDialog() = DialogResult.OK Then TBPathPohoda.Text = FBD.SelectedPath
+            End Using
+        End Sub
+
+        Private Sub BUlozit_Click(sender As Object, e As EventArgs)
+            IO.File.WriteAllLines("nastav.txt", {TBPathPohoda.Text, TBServerName.Text, TBDatabase.Text, TBNameAdmin.Text, TBNameUziv.Text,
+                                                 ChBNotMicrosoftPass.Checked.ToString, ChBBezZalohy.Checked.ToString})
+            Dim ini As List(Of String) = New PJK.ZpracNast().LoadIni(False).ToList
+            While ini.Count < 3
+                ini.Add("")
+            End While
+            ini(1) = TBPassAdmin.Text
+            ini(2) = TBPassUziv.Text
+            IO.File.WriteAllLines(PJK.ZpracNast.SouborIni, ini)
+            Close()
+        End Sub
+
+        Private Sub Nastaveni_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+            RaiseEvent CloseForm()
+        End Sub
+    End Class
+End Namespace
