@@ -63,7 +63,7 @@ Namespace Global.ZALNOVIA
             ChBBezZalohy.Checked = fWork.Get_value(nast, 6, False)
             TBPassAdmin.Text = fWork.Get_value(ini, 1)
             TBPassUziv.Text = fWork.Get_value(ini, 2)
-            TLPSql.Visible = sql And Not fWork.Get_value(ini, 6, True)
+            TLPSql.Visible = sql And Not CBool(fWork.Get_value(ini, 6, True))
             TLPPohoda.Visible = pohoda
             ChBBezZalohy.Visible = zaloha
             ShowDialog()
