@@ -67,7 +67,7 @@ Public Class Pomocnik
             ElseIf f.Modal AndAlso Dialog IsNot Nothing AndAlso f.Visible Then
                 Dim akce As Action(Of Form) = Dialog
                 Dialog = Nothing
-                akce(f)
+                f.BeginInvoke(New MethodInvoker(Sub() akce(f)))
             End If
         Next
     End Sub
