@@ -656,6 +656,8 @@ Partial Public Class Hlavni
         CBAdr.Items.Clear()
         CBSklad.Items.Clear()
         If chyba = "" Then
+            p2dAdresa = p2dAdr
+            p2dSklad = p2dSkl
             DejAdrSkl(p2dAdr, p2dSkl)
         End If
 

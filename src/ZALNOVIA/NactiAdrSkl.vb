@@ -54,7 +54,7 @@ Namespace Global.ZALNOVIA
             If chyba = "" Then
                 Directory.CreateDirectory("data")
                 If a(5) Then File.WriteAllLines(Soubor("adresy", a(7)), odpoved...<adb:addressbookHeader>.Select(
-                    Function(h) String.Join(";", h.<adb:id>.Value, h...<typ:company>.Value, h...<typ:name>.Value, h...<typ:street>.Value, h...<typ:city>.Value, h...<typ:zip>.Value)))
+                    Function(h) String.Join(";", h.<adb:id>.Value, If(h...<typ:company>.Value, h...<typ:name>.Value), h...<typ:name>.Value, h...<typ:street>.Value, h...<typ:city>.Value, h...<typ:zip>.Value)))
                 If a(6) Then File.WriteAllLines(Soubor("sklady", a(7)), odpoved...<sto:storeHeader>.Select(
                     Function(h) String.Join(";", h.<sto:id>.Value, h.<sto:name>.Value, h.<sto:text>.Value)))
             End If
