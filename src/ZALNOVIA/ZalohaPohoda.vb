@@ -27,7 +27,7 @@ Namespace Global.ZALNOVIA
                 Dim zalohy As String = Directory.CreateDirectory(Path.Combine(a(0), "Zalohy")).FullName
                 File.Copy(soubor, Path.Combine(zalohy, Path.GetFileNameWithoutExtension(soubor) & "_" & razitko & Path.GetExtension(soubor)))
             Else
-                Dim pripojeni As New SqlConnectionStringBuilder With {.DataSource = a(2), .InitialCatalog = "master", .IntegratedSecurity = Not a(5), .ConnectTimeout = 15}
+                Dim pripojeni As New SqlConnectionStringBuilder With {.DataSource = a(2), .InitialCatalog = "master", .IntegratedSecurity = Not a(5)}
                 If a(5) Then
                     pripojeni.UserID = a(3)
                     pripojeni.Password = a(4)
