@@ -33,7 +33,7 @@ Namespace Global.ZALNOVIA
         ''' v pořádku, jinak poznámky chybných položek.
         ''' </summary>
         Public Function VolejPohodu(xmlName As String, cestaPohoda As String, uzivatel As String, heslo As String, zobrazitOkno As Boolean) As String
-            Dim program As String = Path.Combine(cestaPohoda, "Pohoda.exe")
+            Dim program As String = Path.GetFullPath(Path.Combine(cestaPohoda, "Pohoda.exe"))
             If Not File.Exists(program) Then Return "Nenalezen program " & program
             File.Delete(DejOdpoved(xmlName))
             Dim info As New ProcessStartInfo(program, "/XML """ & uzivatel & """ """ & heslo & """ """ & Soubor(xmlName & ".ini") & """") With {
