@@ -22,6 +22,7 @@ Namespace Global.ZALNOVIA
             PTlacitka.Controls.AddRange({BOk, BStorno})
             Controls.Add(GVFirmy)
             Controls.Add(PTlacitka)
+            AcceptButton = BOk
             CancelButton = BStorno
             AddHandler BOk.Click, AddressOf BOk_Click
         End Sub
