@@ -5,23 +5,19 @@ Namespace Global.ZALNOVIA
     ''' CloseForm.
     ''' </summary>
     Public Class Nastaveni
-        Inherits Form
+        Inherits DialogPJ
 
-        Public Event CloseForm()
         Public ReadOnly TBPathPohoda, TBDatabase, TBNameUziv, TBServerName, TBNameAdmin As New TextBox With {.Width = 300}
         Public ReadOnly TBPassUziv, TBPassAdmin As New TextBox With {.Width = 300, .UseSystemPasswordChar = True}
         Public ReadOnly ChBNotMicrosoftPass As New CheckBox With {.Text = "Přihlášení k SQL jménem a heslem (ne přes Windows)", .AutoSize = True}
         Public ReadOnly ChBBezZalohy As New CheckBox With {.Text = "Bez zálohy", .AutoSize = True}
         Private ReadOnly BPathPohoda As New Button With {.Text = "..."}
-        Private ReadOnly BUlozit As New Button With {.Text = "Uložit"}
-        Private ReadOnly BStorno As New Button With {.Text = "Storno", .DialogResult = DialogResult.Cancel}
         Private ReadOnly TLPPohoda, TLPSql, TLPZaloha As New TableLayoutPanel With {.ColumnCount = 2, .AutoSize = True, .Dock = DockStyle.Top}
 
         Public Sub New()
             Text = "Nastavení"
-            StartPosition = FormStartPosition.CenterScreen
             FormBorderStyle = FormBorderStyle.FixedDialog
-            AutoSize = True
+            ClientSize = New Size(500, 260)
             Pridej(TLPPohoda, "Adresář SW Pohoda", TBPathPohoda, BPathPohoda)
             Pridej(TLPPohoda, "Databáze", TBDatabase)
             Pridej(TLPPohoda, "Uživatel Pohody", TBNameUziv)
@@ -31,11 +27,8 @@ Namespace Global.ZALNOVIA
             Pridej(TLPSql, "Heslo správce SQL", TBPassAdmin)
             Pridej(TLPSql, "", ChBNotMicrosoftPass)
             Pridej(TLPZaloha, "", ChBBezZalohy)
-            Pridej(TLPZaloha, "", BUlozit, BStorno)
             Controls.AddRange({TLPZaloha, TLPSql, TLPPohoda})
-            AcceptButton = BUlozit
-            CancelButton = BStorno
-            AddHandler BUlozit.Click, AddressOf BUlozit_Click
+            BOk.Text = "Uložit"
             AddHandler BPathPohoda.Click, AddressOf BPathPohoda_Click
         End Sub
 
@@ -75,7 +68,7 @@ Namespace Global.ZALNOVIA
             End Using
         End Sub
 
-        Private Sub BUlozit_Click(sender As Object, e As EventArgs)
+        Private Sub BOk_Click(sender As Object, e As EventArgs) Handles BOk.Click
             IO.File.WriteAllLines("nastav.txt", {TBPathPohoda.Text, TBServerName.Text, TBDatabase.Text, TBNameAdmin.Text, TBNameUziv.Text,
                                                  ChBNotMicrosoftPass.Checked.ToString, ChBBezZalohy.Checked.ToString})
             Dim ini As List(Of String) = New PJK.ZpracNast().LoadIni(False).ToList
@@ -86,10 +79,6 @@ Namespace Global.ZALNOVIA
             ini(2) = TBPassUziv.Text
             IO.File.WriteAllLines(PJK.ZpracNast.SouborIni, ini)
             Close()
-        End Sub
-
-        Private Sub Nastaveni_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-            RaiseEvent CloseForm()
         End Sub
     End Class
 End Namespace

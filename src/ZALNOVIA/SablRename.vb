@@ -4,27 +4,17 @@ Namespace Global.ZALNOVIA
     ''' CloseFormOk s novým názvem, zavření vždy CloseForm.
     ''' </summary>
     Public Class SablRename
-        Inherits Form
+        Inherits DialogPJ
 
         Public Event CloseFormOk(novyNazev As String)
-        Public Event CloseForm()
         Public ReadOnly TBNazev As New TextBox With {.Dock = DockStyle.Top}
-        Private ReadOnly BOk As New Button With {.Text = "OK", .Dock = DockStyle.Right}
-        Private ReadOnly BStorno As New Button With {.Text = "Storno", .Dock = DockStyle.Right, .DialogResult = DialogResult.Cancel}
         Private ReadOnly sablNast As New PJK.SablNast
         Private akce, typ, nazev As String
 
         Public Sub New()
-            StartPosition = FormStartPosition.CenterScreen
             FormBorderStyle = FormBorderStyle.FixedDialog
             ClientSize = New Size(320, 56)
-            Dim PTlacitka As New Panel With {.Dock = DockStyle.Bottom, .Height = 28}
-            PTlacitka.Controls.AddRange({BOk, BStorno})
             Controls.Add(TBNazev)
-            Controls.Add(PTlacitka)
-            AcceptButton = BOk
-            CancelButton = BStorno
-            AddHandler BOk.Click, AddressOf BOk_Click
         End Sub
 
         Public Sub ShowIn(akce As String, typ As String, nazev As String)
@@ -36,7 +26,7 @@ Namespace Global.ZALNOVIA
             ShowDialog()
         End Sub
 
-        Private Sub BOk_Click(sender As Object, e As EventArgs)
+        Private Sub BOk_Click(sender As Object, e As EventArgs) Handles BOk.Click
             Dim novy As String = TBNazev.Text.Trim
             If novy = "" Then
                 MessageBox.Show("Není zadán nový název šablony.", "Chyba", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -48,10 +38,6 @@ Namespace Global.ZALNOVIA
                 RaiseEvent CloseFormOk(novy)
                 Close()
             End If
-        End Sub
-
-        Private Sub SablRename_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-            RaiseEvent CloseForm()
         End Sub
     End Class
 End Namespace
