@@ -12,7 +12,7 @@ Namespace Global.ZALNOVIA
             Return Path.Combine({Directory.GetCurrentDirectory, "xml"}.Concat(casti).ToArray)
         End Function
 
-        Public Function DejOdpoved(xmlName As String) As String
+        Private Function DejOdpoved(xmlName As String) As String
             Return Soubor("response", xmlName & ".xml")
         End Function
 
