@@ -17,8 +17,10 @@ Namespace Global.PJK
             Return IO.File.ReadAllLines(soubor)
         End Function
 
+        ''' <summary>
+        ''' Hodnoty nastav.ini; volající předávají False a chybějící soubor hlášen není.
+        ''' </summary>
         Public Function LoadIni(hlasitChybu As Boolean) As String()
-            If hlasitChybu AndAlso Not IO.File.Exists(SouborIni) Then MessageBox.Show("Nenalezen soubor " & SouborIni & ".", "Chyba", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return LoadNast(SouborIni)
         End Function
     End Class
