@@ -15,6 +15,7 @@ Public Class Pomocnik
     Public ReadOnly Adresar As String = Path.Combine(Path.GetTempPath(), "ask_" & Guid.NewGuid.ToString("N"))
     Public ReadOnly Zpravy As New List(Of String)
     Public Dialog As Action(Of Form)
+    Private ReadOnly zavirane As New HashSet(Of Form)
     Private ReadOnly casovac As New System.Windows.Forms.Timer With {.Interval = 50}
     Private ReadOnly puvodni As String = Directory.GetCurrentDirectory
 
@@ -60,9 +61,8 @@ Public Class Pomocnik
     Private Sub Obsluz(sender As Object, e As EventArgs)
         For Each f In Application.OpenForms.Cast(Of Form).ToList
             If f.GetType.Name = "MessageBoxForm" Then
-                SyncLock Zpravy
-                    Zpravy.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                End SyncLock
+                If Not f.Visible Then Continue For
+                If zavirane.Add(f) Then Zpravy.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
             ElseIf f.Modal AndAlso Dialog IsNot Nothing AndAlso f.Visible Then
                 Dim akce As Action(Of Form) = Dialog
