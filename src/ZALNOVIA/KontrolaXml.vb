@@ -33,6 +33,10 @@ Namespace Global.ZALNOVIA
         ''' v pořádku, jinak poznámky chybných položek.
         ''' </summary>
         Public Function VolejPohodu(xmlName As String, cestaPohoda As String, uzivatel As String, heslo As String, zobrazitOkno As Boolean) As String
+            Return Volej(xmlName, cestaPohoda, uzivatel, heslo, zobrazitOkno, Nothing)
+        End Function
+
+        Private Function Volej(xmlName As String, cestaPohoda As String, uzivatel As String, heslo As String, zobrazitOkno As Boolean, ByRef odpoved As XElement) As String
             Dim program As String = Path.GetFullPath(Path.Combine(cestaPohoda, "Pohoda.exe"))
             If Not File.Exists(program) Then Return "Nenalezen program " & program
             File.Delete(DejOdpoved(xmlName))
@@ -43,7 +47,7 @@ Namespace Global.ZALNOVIA
             End Using
             If Not File.Exists(DejOdpoved(xmlName)) Then Return "Pohoda nevrátila odpověď " & DejOdpoved(xmlName)
 
-            Dim odpoved As XElement = XElement.Load(DejOdpoved(xmlName))
+            odpoved = XElement.Load(DejOdpoved(xmlName))
             Dim chyby As New List(Of String)
             If odpoved.@state <> "ok" Then chyby.Add(odpoved.@note)
             For Each polozka In odpoved.<rsp:responsePackItem>.Where(Function(p) p.@state <> "ok")
@@ -62,9 +66,7 @@ Namespace Global.ZALNOVIA
             Directory.CreateDirectory(Soubor())
             balik.Save(Soubor(xmlName & ".xml"))
             DejIni(xmlName, databaze)
-            Dim chyba As String = VolejPohodu(xmlName, cesta, uzivatel, heslo, False)
-            If chyba = "" Then odpoved = XElement.Load(DejOdpoved(xmlName))
-            Return chyba
+            Return Volej(xmlName, cesta, uzivatel, heslo, False, odpoved)
         End Function
     End Class
 End Namespace
