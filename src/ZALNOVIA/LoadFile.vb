@@ -91,7 +91,7 @@ Namespace Global.ZALNOVIA
                     radky = NactiXml(a(1), a(7), a(8))
             End Select
             If a(0) <> 4 Then radky = radky.Skip(a(3) - 1).ToList
-            If radky.Count = 0 Then Throw New Exception("Soubor neobsahuje žádná data.")
+            If radky.Count < 2 Then Throw New Exception("Soubor neobsahuje žádná data.")
 
             Dim pocCol As Integer = radky.Max(Function(r) r.Length) - 1
             Dim p2d(pocCol, radky.Count - 1) As String

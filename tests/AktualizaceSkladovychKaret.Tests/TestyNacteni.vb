@@ -54,7 +54,7 @@ Public Class TestyNacteni
     End Sub
 
     <Fact>
-    Sub Chybejici_list_hlasi_duvod_a_nic_nenacte()
+    Sub Chybejici_list_a_soubor_bez_dat_hlasi_duvod_a_nic_nenactou()
         Using p As New Pomocnik()
             Dim hl As Hlavni = p.Spust()
             hl.TBList.Text = "Neni"
@@ -62,6 +62,11 @@ Public Class TestyNacteni
             Assert.Contains(p.Zpravy, Function(z) z.Contains("List Neni nebyl v souboru nalezen."))
             Assert.Equal("0", hl.LPolozek.Text)
             Assert.False(hl.BZalDatabase.Enabled)
+
+            Nacti(p, hl.RBCsv, p.Soubor("cenik.csv", "Kod;Nazev"))
+            Assert.EndsWith(" nelze načíst: Soubor neobsahuje žádná data.", p.Zpravy.Last)
+            Assert.True(hl.Enabled)
+            Assert.Equal("0", hl.LPolozek.Text)
         End Using
     End Sub
 
