@@ -56,9 +56,12 @@ Namespace Global.ZALNOVIA
             ChBBezZalohy.Checked = fWork.Get_value(nast, 6, False)
             TBPassAdmin.Text = fWork.Get_value(ini, 1)
             TBPassUziv.Text = fWork.Get_value(ini, 2)
-            TLPSql.Visible = sql And Not CBool(fWork.Get_value(ini, 6, True))
+            Dim zobrazSql As Boolean = sql And Not CBool(fWork.Get_value(ini, 6, True))
+            TLPSql.Visible = zobrazSql
             TLPPohoda.Visible = pohoda
             ChBBezZalohy.Visible = zaloha
+            ' Výška podle zobrazených částí, aby žádný řádek nezůstal pod tlačítky.
+            ClientSize = New Size(500, 28 + If(pohoda, TLPPohoda.PreferredSize.Height, 0) + If(zobrazSql, TLPSql.PreferredSize.Height, 0) + TLPZaloha.PreferredSize.Height)
             ShowDialog()
         End Sub
 
