@@ -58,7 +58,8 @@ Namespace Global.ZALNOVIA
                     Dim cil As String = Path.Combine(a(4), DejNazevObr(zdroj))
                     If zdroj.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Or zdroj.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
                         klient.DownloadFile(zdroj, cil)
-                    Else
+                    ElseIf Not String.Equals(Path.GetFullPath(zdroj), Path.GetFullPath(cil), StringComparison.OrdinalIgnoreCase) Then
+                        ' Obrázek, který už v adresáři leží, se nekopíruje sám na sebe.
                         File.Copy(zdroj, cil, True)
                     End If
                 Next

@@ -46,19 +46,23 @@ Public Class TestyObrazky
             Try
                 Dim slozka As String = Directory.CreateDirectory(Path.Combine(p.Adresar, "obrazky")).FullName
                 Dim mistni As String = p.Soubor("m6.png", "obrazek")
+                Dim vSlozce As String = Path.Combine(slozka, "b001.jpg")
+                File.WriteAllBytes(vSlozce, obrazek)
                 Dim hl As Hlavni = p.Spust()
                 hl.NUDKodZas.Value = 1
                 hl.NUDObr.Value = 2
                 hl.TBObrPath.Text = slozka
                 For beh = 1 To 2
                     p.Zpravy.Clear()
-                    TestyAktualizace.Aktualizuj(p, "Kod;Obr", "A001;" & server.Prefixes.Single & "obr/a001.jpg?v=2", "A002;" & mistni)
+                    TestyAktualizace.Aktualizuj(p, "Kod;Obr", "A001;" & server.Prefixes.Single & "obr/a001.jpg?v=2", "A002;" & mistni, "B001;" & vSlozce)
                     Assert.Equal({"Odeslání dokladů dokončeno."}, p.Zpravy)
                 Next
                 Assert.Equal(obrazek, File.ReadAllBytes(Path.Combine(slozka, "a001.jpg")))
                 Assert.Equal(File.ReadAllBytes(mistni), File.ReadAllBytes(Path.Combine(slozka, "m6.png")))
                 Assert.Equal({"a001.jpg"}, Obrazky(p, "A001"))
                 Assert.Equal({"m6.png"}, Obrazky(p, "A002"))
+                Assert.Equal(obrazek, File.ReadAllBytes(vSlozce))
+                Assert.Equal({"b001.jpg"}, Obrazky(p, "B001"))
             Finally
                 server.Close()
             End Try
