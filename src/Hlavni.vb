@@ -112,7 +112,7 @@ Partial Public Class Hlavni
         LPolozek.Text = "0"
         ' Default values apply when the template did not set them.
         If TBOddel.Text = "" Then TBOddel.Text = ";"
-        If TBVybSou.Text = "" Then
+        If TBVybSou.Text = "" And TBVybSouSabl.Text = "" Then
             BLoadFile.Enabled = False
         Else
             BLoadFile.Enabled = True
@@ -143,8 +143,8 @@ Partial Public Class Hlavni
         Me.DejAdrSkl(p2dAdresa, p2dSklad)
 
         ' The unattended chain is load, then LoadFile_dejData, then either the backup or the
-        ' update. PerformClick raises Click only when the button can be selected, so an empty file
-        ' path stops the chain here.
+        ' update. PerformClick raises Click only when the button can be selected, so the chain stops
+        ' here when neither file box holds a path.
         If Me.automat Then
             fileWork.WriteToLog(Directory.GetCurrentDirectory & "\" & Application.ProductName & ".log", "Program spuštěn.")
             Me.BLoadFile.PerformClick()

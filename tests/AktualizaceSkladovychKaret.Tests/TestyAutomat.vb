@@ -23,8 +23,8 @@ Public Class TestyAutomat
         End Try
     End Sub
 
-    <Fact>
-    Sub Automat_se_sablonou_nacte_zazalohuje_aktualizuje_a_zapise_log()
+    <Theory, InlineData(True), InlineData(False)>
+    Sub Automat_se_sablonou_nacte_zazalohuje_aktualizuje_a_zapise_log(souborVNastaveni As Boolean)
         Using p As New Pomocnik({"pohoda", "", "ukazka.xml", "", "admin", "False", "False"})
             Dim cenik As String = p.Soubor("cenik.csv", "Kod;Cena", "A001;77", "A002;88")
             Dim hl As Hlavni = p.Spust()
@@ -34,7 +34,7 @@ Public Class TestyAutomat
             hl.CBSablona.Text = "Cenik"
             Dim sablona As New PJK.SablNast
             sablona.SaveSablona("sablona", "Cenik", "", New ObsluhaSablona().DejRetezSablona("sablona"))
-            hl.TBVybSou.Text = cenik
+            If souborVNastaveni Then hl.TBVybSou.Text = cenik
             hl.RBCsv.Checked = True
             hl.Close()
 
