@@ -1,3 +1,4 @@
+Imports AktualizaceSkladovychKaret
 Imports System.ComponentModel
 Imports System.IO
 Imports <xmlns:typ="http://www.stormware.cz/schema/version_2/type.xsd">
@@ -21,6 +22,8 @@ Namespace Global.ZALNOVIA
         End Function
 
         Private Function Nacti(druh As String, ic As String, sloupcu As Integer) As String(,)
+            ' Seznamy více firem načtené bez IČ firmy jsou uložené pod IČ z nastav.ini.
+            If ic = "" AndAlso Hlavni.MultiLicence Then ic = Hlavni.IcZak
             Dim radky() As String = If(File.Exists(Soubor(druh, ic)), File.ReadAllLines(Soubor(druh, ic)), {})
             Dim p2d(sloupcu - 1, radky.Length - 1) As String
             For r = 0 To radky.Length - 1

@@ -3,7 +3,7 @@ Imports ZALNOVIA
 Public Class TestyAdresy
     Private Shared ReadOnly upravaSablon() As String = {"", "", "", "True"}
 
-    Private Shared Sub NactiZPohody(p As Pomocnik)
+    Friend Shared Sub NactiZPohody(p As Pomocnik)
         p.Hlavni.BAktAdrSkl.PerformClick()
         p.Cekej(Function() p.Hlavni.Enabled AndAlso p.Zpravy.Count > 0)
     End Sub

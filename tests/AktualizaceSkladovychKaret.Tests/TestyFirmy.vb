@@ -3,10 +3,14 @@ Imports ZALNOVIA
 Public Class TestyFirmy
     <Fact>
     Sub Firmy_z_dialogu_a_aktualizace_jednotky_vybrane_firmy()
-        Using p As New Pomocnik(ini:={"12345678", "", "", "", "", "", "", "", "", "", "True"})
+        Using p As New Pomocnik(ini:={"12345678", "", "", "True", "", "", "", "", "", "", "True"})
             Dim beta As String = Path.Combine(p.Adresar, "pohoda", "Data", "beta.xml")
             File.Copy(p.Jednotka, beta)
             Dim hl As Hlavni = p.Spust()
+            TestyAdresy.NactiZPohody(p)
+            hl.Close()
+            hl = p.Spust()
+            Assert.Equal({"ZBOZI", "MATERIAL"}, hl.CBSklad.Items.Cast(Of String))
             p.Dialog = Sub(f)
                            Dim grid As DataGridView = CType(f, CisFirmy).GVFirmy
                            grid.Rows.Add("1", "Alfa", "11111111", "")
