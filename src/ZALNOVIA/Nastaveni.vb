@@ -17,7 +17,6 @@ Namespace Global.ZALNOVIA
         Public Sub New()
             Text = "Nastavení"
             FormBorderStyle = FormBorderStyle.FixedDialog
-            ClientSize = New Size(500, 260)
             Pridej(TLPPohoda, "Adresář SW Pohoda", TBPathPohoda, BPathPohoda)
             Pridej(TLPPohoda, "Databáze", TBDatabase)
             Pridej(TLPPohoda, "Uživatel Pohody", TBNameUziv)
