@@ -58,7 +58,7 @@ Public Class ObsluhaNastaveni
                 Dim radekCsv As String = reader.ReadLine()
                 If radekCsv <> "" Then
                     Dim cast As Object
-                    cast = radekCsv.Split(";")
+                    cast = radekCsv.Split(";").Select(AddressOf fWork.CtiPole).ToArray
                     Dim celkRadek As Integer = radekCsv.Split(";").Count
                     With Hlavni
                         If celkRadek > 0 Then .TBVybSou.Text = fWork.Get_value(cast, 0)
@@ -83,13 +83,14 @@ Public Class ObsluhaNastaveni
 
     ''' <summary>
     ''' Overwrites nastav.csv with one line whose field order must match the indices read in
-    ''' LoadNastOstatni. Booleans are written as True or False.
+    ''' LoadNastOstatni. Booleans are written as True or False, texts through ZapisPole, and an
+    ''' empty separator as ";", the default that Hlavni_Load gives it.
     ''' </summary>
     Public Sub SaveNastOstatni()
         Using writer As New System.IO.StreamWriter("nastav.csv")
             Dim radset As String = ""
             With Hlavni
-                radset = .TBVybSou.Text & ";" & .LVybSou.Text & ";" & .RBXls.Checked & ";" & .RBXlsAlter.Checked & ";" & .RBCsv.Checked & ";" & .TBList.Text & ";" & .NUDOdRow.Value & ";" & Asc(Hlavni.TBOddel.Text) & ";" & .CBKodovani.Text & ";" & .CBSablona.Text & ";" & .NUDPorList.Value & ";" & .RBXml.Checked
+                radset = fWork.ZapisPole(.TBVybSou.Text) & ";" & fWork.ZapisPole(.LVybSou.Text) & ";" & .RBXls.Checked & ";" & .RBXlsAlter.Checked & ";" & .RBCsv.Checked & ";" & fWork.ZapisPole(.TBList.Text) & ";" & .NUDOdRow.Value & ";" & Asc(Hlavni.TBOddel.Text & ";") & ";" & fWork.ZapisPole(.CBKodovani.Text) & ";" & fWork.ZapisPole(.CBSablona.Text) & ";" & .NUDPorList.Value & ";" & .RBXml.Checked
             End With
             writer.WriteLine(radset)
             writer.Flush()

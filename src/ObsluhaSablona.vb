@@ -1,24 +1,25 @@
 Public Class ObsluhaSablona
     Dim sablNast As New PJK.SablNast
+    Dim fWork As New PJK.FileWork
     ''' <summary>
     ''' Builds one settings line of 57 fields: index 0 is typ, 1 is the template name, and 2–56 are
-    ''' the form values. Their order must match the indexes RozdelRetezSablona reads. A ';' inside
-    ''' any text value shifts every later field by one. Numbers and True/False are written as
-    ''' strings in the current culture, so reading them back assumes the same culture.
+    ''' the form values. Their order must match the indexes RozdelRetezSablona reads. Text values go
+    ''' through ZapisPole, so a ';' inside them stays in its field. Numbers and True/False are
+    ''' written as strings in the current culture, so reading them back assumes the same culture.
     ''' </summary>
     Function DejRetezSablona(typ As String) As String
         With Hlavni
-            Return typ & ";" & .CBSablona.Text & ";" & .NUDKodZas.Value & ";" & .NUDEANZas.Value & ";" & .NUDNazZas.Value & ";" &
-                .NUDMJ.Value & ";" & .NUDProdCena.Value & ";" & .NUDCutRow.Value & ";" & .NUDOdRow.Value & ";" & .CBSklad.Text & ";" & .CBAdr.Text & ";" & .NUDNakCena.Value & ";" &
+            Return typ & ";" & fWork.ZapisPole(.CBSablona.Text) & ";" & .NUDKodZas.Value & ";" & .NUDEANZas.Value & ";" & .NUDNazZas.Value & ";" &
+                .NUDMJ.Value & ";" & .NUDProdCena.Value & ";" & .NUDCutRow.Value & ";" & .NUDOdRow.Value & ";" & fWork.ZapisPole(.CBSklad.Text) & ";" & fWork.ZapisPole(.CBAdr.Text) & ";" & .NUDNakCena.Value & ";" &
                 .ChBSDphProd.Checked & ";" & .ChBSDphNak.Checked & ";" & .NUDUprObjNazev.Value & ";" & .NUDUprNazev.Value & ";" & .NUDUprEan.Value & ";" &
-                .NUDObjNaz.Value & ";" & .CBFirma.Text & ";" & .ChBZalozKarty.Checked & ";" & .TBCenSkp.Text & ";" & .NUDDph.Value & ";" & .TBDph0.Text & ";" &
-                .TBDph1.Text & ";" & .TBDph2.Text & ";" & .TBDphHigh.Text & ";" & .NUDCelkem2SnizProdej.Value & ";" & .NUDCenaZaMjProdej.Value & ";" &
-                .NUDCelkem0DPHProdej.Value & ";" & .NUDCelkem1SnizProdej.Value & ";" & .NUDCelkemPlneDPHProdej.Value & ";" & .TBVybSouSabl.Text & ";" &
+                .NUDObjNaz.Value & ";" & fWork.ZapisPole(.CBFirma.Text) & ";" & .ChBZalozKarty.Checked & ";" & fWork.ZapisPole(.TBCenSkp.Text) & ";" & .NUDDph.Value & ";" & fWork.ZapisPole(.TBDph0.Text) & ";" &
+                fWork.ZapisPole(.TBDph1.Text) & ";" & fWork.ZapisPole(.TBDph2.Text) & ";" & fWork.ZapisPole(.TBDphHigh.Text) & ";" & .NUDCelkem2SnizProdej.Value & ";" & .NUDCenaZaMjProdej.Value & ";" &
+                .NUDCelkem0DPHProdej.Value & ";" & .NUDCelkem1SnizProdej.Value & ";" & .NUDCelkemPlneDPHProdej.Value & ";" & fWork.ZapisPole(.TBVybSouSabl.Text) & ";" &
                 .NUDMJ2.Value & ";" & .NUDMJ2Koeficient.Value & ";" & .NUDVyrobce.Value & ";" & .NUDLimitMin.Value & ";" & .NUDHmotnost.Value & ";" &
-                .NUDObjem.Value & ";" & .NUDStrPopis.Value & ";" & .NUDObr.Value & ";" & .TBObrPath.Text & ";" & .TBElementRepeat.Text & ";" &
-                .TBElementRepeatName.Text & ";" & .NUDNote.Value & ";" & .NUDText.Value & ";" & .NUDShortName.Value & ";" &
-                .NUDPodrobnyPopis.Value & ";" & .NUDSouvisOdkaz.Value & ";" & .TBVP1.Text & ";" & .NUDVP1Length.Value & ";" & .NUDVP1Col.Value & ";" &
-                .TBVP2.Text & ";" & .NUDVP2Length.Value & ";" & .NUDVP2Col.Value & ";" & .TBVP3.Text & ";" & .NUDVP3Length.Value & ";" & .NUDVP3Col.Value
+                .NUDObjem.Value & ";" & .NUDStrPopis.Value & ";" & .NUDObr.Value & ";" & fWork.ZapisPole(.TBObrPath.Text) & ";" & fWork.ZapisPole(.TBElementRepeat.Text) & ";" &
+                fWork.ZapisPole(.TBElementRepeatName.Text) & ";" & .NUDNote.Value & ";" & .NUDText.Value & ";" & .NUDShortName.Value & ";" &
+                .NUDPodrobnyPopis.Value & ";" & .NUDSouvisOdkaz.Value & ";" & fWork.ZapisPole(.TBVP1.Text) & ";" & .NUDVP1Length.Value & ";" & .NUDVP1Col.Value & ";" &
+                fWork.ZapisPole(.TBVP2.Text) & ";" & .NUDVP2Length.Value & ";" & .NUDVP2Col.Value & ";" & fWork.ZapisPole(.TBVP3.Text) & ";" & .NUDVP3Length.Value & ";" & .NUDVP3Col.Value
 
         End With
     End Function
@@ -33,7 +34,7 @@ Public Class ObsluhaSablona
             ' An empty line resets every value but keeps the template name.
             If txt <> "" Then
                 Dim pole
-                pole = Split(txt, ";")
+                pole = Split(txt, ";").Select(AddressOf fWork.CtiPole).ToArray
                 Dim i As Integer = pole.length
                 ' Each "i > n" check guards pole(n), so a line saved before later fields existed
                 ' does not index past the array.
@@ -126,14 +127,15 @@ Public Class ObsluhaSablona
                 Else
                     .CBFirma.Text = ""
                 End If
-                ' With 19 or fewer fields this checkbox keeps its current state. An empty field
-                ' gives False.
+                ' An empty field gives False.
                 If i > 19 Then
                     If pole(19) <> "" Then
                         .ChBZalozKarty.Checked = pole(19)
                     Else
                         .ChBZalozKarty.Checked = False
                     End If
+                Else
+                    .ChBZalozKarty.Checked = False
                 End If
                 If i > 20 Then
                     .TBCenSkp.Text = pole(20)

@@ -11,6 +11,21 @@ Namespace Global.PJK
         End Function
 
         ''' <summary>
+        ''' Text jako pole řádku děleného ";": "%" se zapíše jako "%25" a ";" jako "%3B", takže text
+        ''' řádek nerozdělí.
+        ''' </summary>
+        Public Function ZapisPole(text As String) As String
+            Return text.Replace("%", "%25").Replace(";", "%3B")
+        End Function
+
+        ''' <summary>
+        ''' Text pole zapsaného ZapisPole.
+        ''' </summary>
+        Public Function CtiPole(pole As String) As String
+            Return pole.Replace("%3B", ";").Replace("%25", "%")
+        End Function
+
+        ''' <summary>
         ''' Připíše do logu řádek s datem a časem.
         ''' </summary>
         Public Sub WriteToLog(cesta As String, text As String)

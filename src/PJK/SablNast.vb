@@ -5,6 +5,7 @@ Namespace Global.PJK
     ''' </summary>
     Public Class SablNast
         Private ReadOnly soubor As String = IO.Path.Combine("data", "sablony.txt")
+        Private ReadOnly fWork As New FileWork
 
         Private Function NactiRadky() As List(Of String)
             If Not IO.File.Exists(soubor) Then Return New List(Of String)
@@ -13,11 +14,11 @@ Namespace Global.PJK
 
         Private Function JeSablona(radek As String, typ As String, nazev As String) As Boolean
             Dim pole() As String = radek.Split(";"c)
-            Return pole.Length > 1 AndAlso pole(0) = typ AndAlso pole(1) = nazev
+            Return pole.Length > 1 AndAlso pole(0) = typ AndAlso fWork.CtiPole(pole(1)) = nazev
         End Function
 
         Public Function DejSeznamSablon(typ As String) As String()
-            Return (From radek In NactiRadky() Let pole = radek.Split(";"c) Where pole.Length > 1 AndAlso pole(0) = typ Select pole(1)).ToArray
+            Return (From radek In NactiRadky() Let pole = radek.Split(";"c) Where pole.Length > 1 AndAlso pole(0) = typ Select fWork.CtiPole(pole(1))).ToArray
         End Function
 
         Public Function LoadSablona(typ As String, nazev As String) As String
@@ -31,7 +32,7 @@ Namespace Global.PJK
             Dim pole() As String = radek.Split(";"c)
             If pole.Length < 2 Then ReDim Preserve pole(1)
             pole(0) = typ
-            pole(1) = nazev
+            pole(1) = fWork.ZapisPole(nazev)
             Dim radky As List(Of String) = NactiRadky()
             Dim idx As Integer = radky.FindIndex(Function(r) JeSablona(r, typ, nazev))
             If idx < 0 Then radky.Add(String.Join(";", pole)) Else radky(idx) = String.Join(";", pole)

@@ -18,23 +18,23 @@ Public Class TestySablony
             hl.CBSklad.Text = "ZBOZI"
             hl.ChBSDphProd.Checked = True
             hl.NUDDph.Value = 5
-            hl.TBDph1.Text = "12"
-            hl.TBVP1.Text = "Barva"
+            hl.TBDph1.Text = "12 %"
+            hl.TBVP1.Text = "Barva;odstín"
             hl.NUDVP1Length.Value = 10
             hl.NUDVP1Col.Value = 4
-            hl.CBSablona.Text = "Cenik"
+            hl.CBSablona.Text = "Cenik;2026"
             hl.BSaveImp.PerformClick()
             Dim ulozeno As String = obsl.DejRetezSablona("sablona")
 
             obsl.ClearSabl(True)
-            hl.CBSablona.Text = "Cenik"
-            hl.CBSablona.SelectedItem = "Cenik"
+            hl.CBSablona.Text = "Cenik;2026"
+            hl.CBSablona.SelectedItem = "Cenik;2026"
             Assert.Equal(ulozeno, obsl.DejRetezSablona("sablona"))
             Assert.True(hl.TBDph1.Enabled)
 
             hl.Close()
             hl = p.Spust()
-            Assert.Equal({"Cenik"}, hl.CBSablona.Items.Cast(Of String))
+            Assert.Equal({"Cenik;2026"}, hl.CBSablona.Items.Cast(Of String))
             Assert.Equal(ulozeno, obsl.DejRetezSablona("sablona"))
         End Using
     End Sub

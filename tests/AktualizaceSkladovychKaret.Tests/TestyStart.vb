@@ -27,21 +27,21 @@ Public Class TestyStart
         End Using
     End Sub
 
-    <Fact>
-    Sub Vybrany_soubor_a_format_preziji_restart_v_nastav_csv()
+    <Theory, InlineData("cenik.csv", ","), InlineData("cenik.csv", ""), InlineData("cenik;2026 %.csv", ",")>
+    Sub Vybrany_soubor_a_format_preziji_restart_v_nastav_csv(soubor As String, oddelovac As String)
         Using p As New Pomocnik()
-            Dim cenik As String = p.Soubor("cenik.csv", "Kod;Cena")
+            Dim cenik As String = p.Soubor(soubor, "Kod;Cena")
             Dim hl As Hlavni = p.Spust()
             hl.TBVybSou.Text = cenik
             hl.RBCsv.Checked = True
-            hl.TBOddel.Text = ","
+            hl.TBOddel.Text = oddelovac
             hl.Close()
             Assert.True(File.Exists("nastav.csv"))
             hl = p.Spust()
             Assert.Equal(cenik, hl.TBVybSou.Text)
-            Assert.Equal("cenik.csv", hl.LVybSou.Text)
+            Assert.Equal(soubor, hl.LVybSou.Text)
             Assert.True(hl.RBCsv.Checked)
-            Assert.Equal(",", hl.TBOddel.Text)
+            Assert.Equal(If(oddelovac = "", ";", oddelovac), hl.TBOddel.Text)
             Assert.True(hl.BLoadFile.Enabled)
         End Using
     End Sub
