@@ -449,6 +449,7 @@ Partial Public Class Hlavni
                 If ChBZalozKarty.Checked Then
                     'založení karet
                     Dim zprCh2 As String = ""
+                    If NUDKodZas.Value = 0 And NUDEANZas.Value = 0 And NUDNazZas.Value = 0 Then zprCh2 = "Pro zakládání karet, musí být vybrán alespoň jeden sloupec definující - ""Kód"",""EAN"" nebo ""Název"""
                     If TBCenSkp.Text = "" Then zprCh2 = "Pokud chcete zakládat karty, musí být zadána cenová skupina existující v dané účetní jednotce."
                     ' This check runs last, so when both fields are empty only the warehouse
                     ' message is shown.

@@ -178,9 +178,9 @@ Public Class ObsluhaZalozKarty
 
                     If .NUDCenaZaMjProdej.Value > 0 Then
                         co = CInt(.NUDCenaZaMjProdej.Value - 1)
-                        ' This reads the grid, not p2dData. An empty cell still gives a string
-                        ' rather than Nothing, so the total-price columns below are then skipped.
-                        itemZas.CenaZaMjProdej = CStr(.GVData(co, radek).Value)
+                        ' An empty cell leaves the price Nothing, so the total-price columns below
+                        ' are tried.
+                        If p2dData(co, radek) <> "" Then itemZas.CenaZaMjProdej = p2dData(co, radek)
                     End If
 
 
@@ -223,7 +223,8 @@ Public Class ObsluhaZalozKarty
             Next
 
             Dim adresa As String = ""
-            If .CBAdr.Text <> "" Then
+            ' A text that matches no address sends no supplier, as in AktualizujKarty.
+            If .CBAdr.Text <> "" AndAlso .CBAdr.FindString(.CBAdr.Text) >= 0 Then
                 adresa = .p2dAdresa(0, .CBAdr.FindString(.CBAdr.Text))
             End If
 
@@ -263,8 +264,8 @@ Public Class ObsluhaZalozKarty
         With Hlavni
             If kontrNast.KontrNastavData(chyba2, 1) And chyba = "" Then
 
-                ' At least one of the Kod, EAN or name columns must be mapped. This is checked
-                ' only after the cards have been created.
+                ' At least one of the Kod, EAN or name columns must be mapped. BAktualizovat
+                ' checks this before the cards are created too.
                 If .NUDKodZas.Value > 0 Or .NUDEANZas.Value > 0 Or .NUDNazZas.Value > 0 Then
                     Dim aktualizuj As New AktualizujKarty
                     aktualizuj.Aktualizuj(automat, bDejZas)

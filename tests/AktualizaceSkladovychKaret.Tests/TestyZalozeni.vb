@@ -21,10 +21,12 @@ Public Class TestyZalozeni
         Using p As New Pomocnik()
             Dim hl As Hlavni = p.Spust()
             Nastav(hl, "ZBOZI", "SK")
-            TestyAktualizace.Aktualizuj(p, "Kod;Nazev;Cena;DPH", "A001;Šroub M6;3;21", "N001;Hřebík 50 mm;0,8;12", "N002;Kniha;199;0")
+            hl.NUDCelkem0DPHProdej.Value = 5
+            hl.CBAdr.Text = "Neznámá"
+            TestyAktualizace.Aktualizuj(p, "Kod;Nazev;Cena;DPH;Celkem", "A001;Šroub M6;3;21;9", "N001;Hřebík 50 mm;0,8;12;9", "N002;Kniha;199;0;9", "N003;Lepidlo;;21;50")
             Assert.Equal({"Odeslání dokladů dokončeno."}, p.Zpravy)
             Dim karty = XElement.Load(p.Jednotka).Elements(stk + "stockHeader").ToList
-            Assert.Equal(5, karty.Count)
+            Assert.Equal(6, karty.Count)
             Assert.Single(karty, Function(k) k.Element(stk + "code").Value = "A001")
             Dim hrebik As XElement = p.Karta("N001")
             Assert.Equal("Hřebík 50 mm", hrebik.Element(stk + "name").Value)
@@ -34,11 +36,12 @@ Public Class TestyZalozeni
             Assert.Equal("SK", hrebik.Element(stk + "typePrice").Value)
             Assert.Equal("none", p.Karta("N002").Element(stk + "sellingRateVAT").Value)
             Assert.Equal("3", p.Karta("A001").Element(stk + "sellingPrice").Value)
+            Assert.Equal("50", p.Karta("N003").Element(stk + "sellingPrice").Value)
         End Using
     End Sub
 
     <Fact>
-    Sub Bez_cenove_skupiny_a_skladu_nic_neodesle()
+    Sub Bez_cenove_skupiny_skladu_a_klicoveho_sloupce_nic_neodesle()
         Using p As New Pomocnik()
             Dim hl As Hlavni = p.Spust()
             Nastav(hl, "ZBOZI", "")
@@ -46,8 +49,14 @@ Public Class TestyZalozeni
             hl.BAktualizovat.PerformClick()
             Nastav(hl, "", "")
             hl.BAktualizovat.PerformClick()
+            Nastav(hl, "ZBOZI", "SK")
+            hl.NUDKodZas.Value = 0
+            hl.NUDUprEan.Value = 1
+            hl.BAktualizovat.PerformClick()
+            p.Cekej(Function() hl.Enabled AndAlso p.Zpravy.Count = 3)
             Assert.Equal({"Pokud chcete zakládat karty, musí být zadána cenová skupina existující v dané účetní jednotce.",
-                          "Pokud chcete zakládat karty, musí být vybrán sklad."}, p.Zpravy)
+                          "Pokud chcete zakládat karty, musí být vybrán sklad.",
+                          "Pro zakládání karet, musí být vybrán alespoň jeden sloupec definující - ""Kód"",""EAN"" nebo ""Název"""}, p.Zpravy)
             Assert.False(Directory.EnumerateFiles(Path.Combine(p.Adresar, "xml")).Any)
         End Using
     End Sub
