@@ -17,6 +17,7 @@ Partial Public Class Hlavni
     Public p2dAdresa As Object
     Dim p2dSklad As Object
 
+    'Je vyžadováno Návrháři Windows Form.
     Private components As System.ComponentModel.IContainer
 
 
@@ -25,33 +26,33 @@ Partial Public Class Hlavni
     End Sub
 
 #Region "Public property"
-    Public Overloads Property Akce() As String = ""
-    Public Overloads Property IcZak() As String = ""
-    Public Overloads Property PassAdmin() As String = ""
-    Public Overloads Property PassUziv() As String = ""
-    Public Overloads Property EditSabl() As Boolean = False
-    Public Overloads Property DatPlatnosti() As String = ""
-    Public Overloads Property PlatNeomezovat() As Boolean = False
-    Public Overloads Property SkrytSQL() As Boolean = False
-    Public Overloads Property MultiLicence() As Boolean = False
-    Public Overloads Property BezZalohy() As Boolean = False
-    Public Overloads Property PathPohoda() As String = ""
-    Public Overloads Property ServerName() As String = ""
-    Public Overloads Property Database() As String = ""
-    Public Overloads Property NameAdmin() As String = ""
-    Public Overloads Property NameUziv() As String = ""
-    Public Overloads Property NotMicrosoftPass() As Boolean = False
+    Public Property Akce() As String = ""
+    Public Property IcZak() As String = ""
+    Public Property PassAdmin() As String = ""
+    Public Property PassUziv() As String = ""
+    Public Property EditSabl() As Boolean = False
+    Public Property DatPlatnosti() As String = ""
+    Public Property PlatNeomezovat() As Boolean = False
+    Public Property SkrytSQL() As Boolean = False
+    Public Property MultiLicence() As Boolean = False
+    Public Property BezZalohy() As Boolean = False
+    Public Property PathPohoda() As String = ""
+    Public Property ServerName() As String = ""
+    Public Property Database() As String = ""
+    Public Property NameAdmin() As String = ""
+    Public Property NameUziv() As String = ""
+    Public Property NotMicrosoftPass() As Boolean = False
 #End Region 'Public property
 #Region "Public"
-    Public Overloads Property [PoleIni]() As Object
-    Public Overloads Property [PoleNast]() As Object
+    Public Property PoleIni() As Object
+    Public Property PoleNast() As Object
 #End Region 'Public
 #Region "properties"
 #Region "private"
-    Private [progress] As New Progress
-    Private [sablNast] As New SablNast
-    Private [fileWork] As New FileWork
-    Private [obslSablona] As New ObsluhaSablona
+    Private progress As New Progress
+    Private sablNast As New SablNast
+    Private fileWork As New FileWork
+    Private obslSablona As New ObsluhaSablona
 #End Region 'private
     Private WithEvents NactiAdrSkl As New ZALNOVIA.NactiAdrSkl
     Private WithEvents Nastaveni As New ZALNOVIA.Nastaveni
@@ -64,8 +65,7 @@ Partial Public Class Hlavni
 #End Region 'properties
     Private automat As Boolean = False
     Private sablona As String = ""
-    Private bDajZas As Boolean = False
-    Private messPJ As New MessagePJ
+    Private bDejZas As Boolean = False
 
 #Region "form"
     Private Sub Hlavni_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -240,7 +240,7 @@ Partial Public Class Hlavni
             wCol = (nazCol.Length + 3) * 7
         End If
         If Not IsNothing(txt) Then
-            w = txt.ToString.Length * 7
+            w = txt.Length * 7
         End If
         If w < 50 Then w = 70
         If w < wCol Then w = wCol
@@ -254,7 +254,7 @@ Partial Public Class Hlavni
     ''' <summary>
     ''' The data comes either as a ready DataTable or as a 2D array, which is converted here.
     ''' </summary>
-    Private Sub LoadFile_dejData(ByVal p2d As Object, ByVal pocRow As Integer, ByVal pocCol As Integer, ByVal [ok] As Boolean, ByVal table As DataTable, ByVal head As List(Of String)) Handles LoadFile.DejData
+    Private Sub LoadFile_dejData(ByVal p2d As Object, ByVal pocRow As Integer, ByVal pocCol As Integer, ByVal ok As Boolean, ByVal table As DataTable, ByVal head As List(Of String)) Handles LoadFile.DejData
         Me.progress.Hide()
 
         ' Rows.Clear throws on a data-bound grid, so a bound grid is cleared by dropping its
@@ -268,8 +268,6 @@ Partial Public Class Hlavni
         End If
 
         If ok Then
-            Dim itmN As New ListViewItem
-
             Dim mess As New ZALNOVIA.MessagePJ
             Me.Activate()
             mess.Show()
@@ -389,7 +387,7 @@ Partial Public Class Hlavni
                 If Path.GetExtension(cesta).ToLower = ".csv" Then
                     Me.Enabled = False
                     Me.progress.ShowIn(ProgressBarStyle.Marquee, "Načítání dat", "Načítám data ze zadaného souboru.")
-                    Me.LoadFile.NactiFile(3, cesta, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text(), 0)
+                    Me.LoadFile.NactiFile(3, cesta, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, 0)
                 Else
                     MessageBox.Show("Není vybrán .csv soubor", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -422,9 +420,7 @@ Partial Public Class Hlavni
     End Sub
 #End Region 'Šablona
 
-    'Je vyžadováno Návrháři Windows Form.
-
-    Private Sub BAktualoizovat_Click(sender As Object, e As EventArgs) Handles BAktualizovat.Click
+    Private Sub BAktualizovat_Click(sender As Object, e As EventArgs) Handles BAktualizovat.Click
         If automat = True Then
             ' The log goes to the current working directory, which is not necessarily the
             ' program's folder.
@@ -432,7 +428,7 @@ Partial Public Class Hlavni
         End If
 
         ' Reset at the start of every run and handed on to whichever operation runs below.
-        bDajZas = False
+        bDejZas = False
         Dim ZprCh As String = ""
         Dim KontrNast As New KontrNastaveni
         If KontrNast.KontrNastavData(ZprCh, 1) Then
@@ -463,7 +459,7 @@ Partial Public Class Hlavni
                         If automat = True Then
                             fileWork.WriteToLog(IO.Directory.GetCurrentDirectory & "\" & Application.ProductName & ".log", "Zahájeno zakládání karet.")
                         End If
-                        obslZalKarty.ZalozKarty(automat, bDajZas)
+                        obslZalKarty.ZalozKarty(automat, bDejZas)
                     End If
                 Else
                     'Aktualizace karet
@@ -473,7 +469,7 @@ Partial Public Class Hlavni
                         If automat = True Then
                             fileWork.WriteToLog(IO.Directory.GetCurrentDirectory & "\" & Application.ProductName & ".log", "Zahájena aktualizace karet.")
                         End If
-                        ObslAktKarty.Aktualizuj(automat, bDajZas)
+                        ObslAktKarty.Aktualizuj(automat, bDejZas)
                     Else
                         MessageBox.Show("Musí být vybrán alespoň jeden sloupec definující klíč pro hledání - ""Kód"",""EAN"",""Název"" nebo ""Objednací název""", "Chyba",
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -684,9 +680,9 @@ Partial Public Class Hlavni
         CBAdr.Items.Clear()
         CBSklad.Items.Clear()
 
-        Dim idxP2D As Object
-        ' Row 1 of each two-dimensional array holds the display names, and getLength(1) gives how
-        ' many entries there are. Entries with empty names are skipped.
+        Dim idxP2D As Integer
+        ' Column 1 of each two-dimensional array holds the display names, and getLength(1) gives
+        ' how many entries there are. Entries with empty names are skipped.
         If p2dAdr.getLength(1) > 0 Then
             For idxP2D = 0 To p2dAdr.getLength(1) - 1
                 If Not p2dAdr(1, idxP2D) = "" Then
@@ -801,7 +797,7 @@ Partial Public Class Hlavni
         DejAdrSkl(p2dAdresa, p2dSklad)
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles NUDDph.ValueChanged
+    Private Sub NUDDph_ValueChanged(sender As Object, e As EventArgs) Handles NUDDph.ValueChanged
         ' A VAT column of zero disables the rate boxes.
         If NUDDph.Value < 1 Then
             TBDph0.Enabled = False

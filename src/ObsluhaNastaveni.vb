@@ -90,7 +90,7 @@ Public Class ObsluhaNastaveni
         Using writer As New System.IO.StreamWriter("nastav.csv")
             Dim radset As String = ""
             With Hlavni
-                radset = fWork.ZapisPole(.TBVybSou.Text) & ";" & fWork.ZapisPole(.LVybSou.Text) & ";" & .RBXls.Checked & ";" & .RBXlsAlter.Checked & ";" & .RBCsv.Checked & ";" & fWork.ZapisPole(.TBList.Text) & ";" & .NUDOdRow.Value & ";" & Asc(Hlavni.TBOddel.Text & ";") & ";" & fWork.ZapisPole(.CBKodovani.Text) & ";" & fWork.ZapisPole(.CBSablona.Text) & ";" & .NUDPorList.Value & ";" & .RBXml.Checked
+                radset = fWork.ZapisPole(.TBVybSou.Text) & ";" & fWork.ZapisPole(.LVybSou.Text) & ";" & .RBXls.Checked & ";" & .RBXlsAlter.Checked & ";" & .RBCsv.Checked & ";" & fWork.ZapisPole(.TBList.Text) & ";" & .NUDOdRow.Value & ";" & Asc(.TBOddel.Text & ";") & ";" & fWork.ZapisPole(.CBKodovani.Text) & ";" & fWork.ZapisPole(.CBSablona.Text) & ";" & .NUDPorList.Value & ";" & .RBXml.Checked
             End With
             writer.WriteLine(radset)
             writer.Flush()
