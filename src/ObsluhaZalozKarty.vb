@@ -13,7 +13,7 @@ Public Class ObsluhaZalozKarty
     ''' an empty list. Each item is compared with every item kept so far, so time grows with the
     ''' square of the count.
     ''' </summary>
-    Private Function DeleteDupl(p2d As List(Of DataZasoby))
+    Private Function DeleteDupl(p2d As List(Of DataZasoby)) As List(Of DataZasoby)
         Dim p2dNew As New List(Of DataZasoby)
         For i = 0 To p2d.Count - 1
             If p2dNew.Count = 0 Then
@@ -40,7 +40,7 @@ Public Class ObsluhaZalozKarty
     Private Function KontrCena(cena As String) As Boolean
         Dim Out As Boolean
         If IsNothing(cena) Then
-            out = False
+            Out = False
         Else
             ' Nothing and zero both count as no price. A non-numeric string makes CDbl throw.
             If CDbl(cena) = 0 Then Out = False Else Out = True
@@ -56,7 +56,6 @@ Public Class ObsluhaZalozKarty
     Private Sub DejCenuADph(sloupec As Integer, radek As Integer, mn As Double, ByRef itemZas As DataZasoby,
                        dph As String, nakup As Boolean, p2d As Object)
 
-        Dim frm As Hlavni = Hlavni
         Dim Cena As String = Cis.DejCisloVypocet(p2d(sloupec, radek))
         If KontrCena(Cena) Then
             If nakup Then
@@ -88,8 +87,6 @@ Public Class ObsluhaZalozKarty
         Hlavni.Enabled = False
         With Hlavni
             Dim cutRow As Integer = CInt(.NUDCutRow.Value)
-            Dim odRow As Integer
-            odRow = CInt(.NUDOdRow.Value)
 
             Dim gvData As Object = .GVData
             Dim p2dData(gvData.Columns.Count - 1, gvData.rows.Count - 1) As String
@@ -106,7 +103,6 @@ Public Class ObsluhaZalozKarty
             ' The last cutRow rows are skipped. With 10 rows and cutRow 2, radek runs from 0 to 7.
             Dim pocRadky As Integer = p2dData.GetLength(1) - 1 - cutRow
             Dim pocZas As Integer = 0
-            Dim p1dCol As New List(Of String)
 
 
             For sloupec = 0 To pocZas
@@ -248,7 +244,7 @@ Public Class ObsluhaZalozKarty
 
             ' Duplicates are dropped only after all rows are built, just before the cards are
             ' created. The end is reported through EndZalozKarty.
-            poleZas = CType(DeleteDupl(poleZas), List(Of DataZasoby))
+            poleZas = DeleteDupl(poleZas)
             ZalKarty.ZalozKarty(.PathPohoda, icZak, database, .NameUziv, .PassUziv, .CBSklad.Text, poleZas, adresa, .TBCenSkp.Text)
         End With
     End Sub
