@@ -9,7 +9,6 @@ Imports System.Xml
 ''' imported on BGW1. Hlavni stays disabled until the chain ends or a step reports failure.
 ''' </summary>
 Public Class AktualizujKarty
-    ReadOnly p2dAdr As Object
     WithEvents BGW1 As New BackgroundWorker()
     ReadOnly Progress As New Progress()
     ReadOnly kontrXml As New KontrolaXml
@@ -76,7 +75,6 @@ Public Class AktualizujKarty
                 Dim posQuest As Integer = file.LastIndexOf("?")
                 Dim del As Integer = file.Length - posQuest
                 file = file.Substring(0, file.Length - del)
-                fullPath = fullPath.Substring(0, fullPath.Length - del)
             End If
             pic = file
         Catch ex As Exception
@@ -170,7 +168,6 @@ Public Class AktualizujKarty
     End Sub
 
     Private Function GetListVP() As List(Of RowVP)
-        Dim row As New RowVP()
         Dim list As New List(Of RowVP)
         With Hlavni
             AddRowVP(list, .TBVP1.Text, Convert.ToInt32(.NUDVP1Length.Value), Convert.ToInt32(.NUDVP1Col.Value))
@@ -201,25 +198,17 @@ Public Class AktualizujKarty
             Dim numberNazZas As Integer = e.Argument(10)
             Dim numberNazev As Integer = e.Argument(11)
             Dim numberMJ As Integer = e.Argument(12)
-            Dim numberUprNazev As Integer = e.Argument(13)
+            Dim numberUprObjNazev As Integer = e.Argument(13)
             Dim numberProdCena As Integer = e.Argument(14)
             Dim numberNakCena As Integer = e.Argument(15)
             Dim ChBSDphProd As Boolean = e.Argument(16)
             Dim ChBSDphNak As Boolean = e.Argument(17)
             Dim numEANDod As Integer = e.Argument(18)
-            Dim end_ As String = e.Argument(19)
-            Dim numRowFrom As String = e.Argument(20)
-            Dim dateFrom As Integer = e.Argument(21)
-            Dim dateFormat As String = e.Argument(22)
-            Dim UprObjNaz As Boolean = e.Argument(24) > 0
-            Dim numberUprObjNaz As String = e.Argument(25)
-            Dim docType As String = e.Argument(26)
-            Dim numRowTo As String = e.Argument(27)
-            Dim textFrom As String = e.Argument(28)
-            Dim textTo As String = e.Argument(29)
-            Dim textReplaceSearch As String = e.Argument(30)
+            Dim cutRow As Integer = e.Argument(20)
+            Dim dodavatel As Boolean = e.Argument(24) > 0
+            Dim idDodavatel As String = e.Argument(25)
             Dim numberStore As String = e.Argument(31)
-            Dim numObjNaz As String = e.Argument(32)
+            Dim numObjNaz As Integer = e.Argument(32)
             Dim zasoby As New List(Of DataZasoby)
             If Not IsNothing(e.Argument(33)) Then
                 zasoby = e.Argument(33)
@@ -236,28 +225,27 @@ Public Class AktualizujKarty
                     If Not datas(1).Equals("") Then dbCode = datas(1)
                 End If
             End If
-            Dim numberVyrobce As String = e.Argument(35) 'výrobce
-            Dim numberStrPopis As String = e.Argument(36) 'stručný popis
-            Dim numberObr As String = e.Argument(37) 'obrázky
-            Dim numberLimitMin As String = e.Argument(38) 'limitní množství
-            Dim numberHmotnost As String = e.Argument(39) 'hmotnost
-            Dim numberObjem As String = e.Argument(40) 'objem
-            Dim numberMJ2 As String = e.Argument(41) 'měrná jednotka
-            Dim numberMJ2Koeficient As String = e.Argument(42) 'multiplicitní koeficient
+            Dim numberVyrobce As Integer = e.Argument(35) 'výrobce
+            Dim numberStrPopis As Integer = e.Argument(36) 'stručný popis
+            Dim numberObr As Integer = e.Argument(37) 'obrázky
+            Dim numberLimitMin As Integer = e.Argument(38) 'limitní množství
+            Dim numberHmotnost As Integer = e.Argument(39) 'hmotnost
+            Dim numberObjem As Integer = e.Argument(40) 'objem
+            Dim numberMJ2 As Integer = e.Argument(41) 'měrná jednotka
+            Dim numberMJ2Koeficient As Integer = e.Argument(42) 'multiplicitní koeficient
             Dim obrPath As String = e.Argument(43) 'cesta k obrázkům
-            Dim numNote As String = e.Argument(44) 'poznámka
-            Dim numNazFirma As String = e.Argument(45) 'text
-            Dim numNazZkr As String = e.Argument(46) 'zkrácený název
-            Dim numPodrobnyPopis As String = e.Argument(47) 'podrobný popis
-            Dim numSouvisOdkaz As String = e.Argument(48) 'související odkaz
+            Dim numNote As Integer = e.Argument(44) 'poznámka
+            Dim numNazFirma As Integer = e.Argument(45) 'text
+            Dim numNazZkr As Integer = e.Argument(46) 'zkrácený název
+            Dim numPodrobnyPopis As Integer = e.Argument(47) 'podrobný popis
+            Dim numSouvisOdkaz As Integer = e.Argument(48) 'související odkaz
             Dim listVP As List(Of RowVP) = e.Argument(49)
 
-            Dim p2dAdr(1, maxRow) As String
+            Dim p2dObjNaz(1, maxRow) As String
             ' DejObjNaz gets maxRow minus the cut rows before maxRow itself is reduced further
             ' down. This keeps the lookup array and the row loop on the same index range. Calling
             ' it after that reduction would subtract the cut twice.
-            If numObjNaz > -1 Then p2dAdr = DejObjNaz(p2d, numObjNaz, zasoby, maxRow - numRowFrom)
-            Dim datum As String = DateTime.Now.Year & "-" & DateTime.Now.Month.ToString("D2") & "-" & DateTime.Now.Day.ToString("D2")
+            If numObjNaz > -1 Then p2dObjNaz = DejObjNaz(p2d, numObjNaz, zasoby, maxRow - cutRow)
 
             ' The xml folder under the current directory has to exist, otherwise XmlWriter.Create
             ' throws into the Catch below. The same xmlName is later passed to DejIni and
@@ -278,16 +266,16 @@ Public Class AktualizujKarty
                 ' Bounds the loop to the grid rows minus the cut rows. For example, 10 rows
                 ' (maxRow 9) with 2 cut gives r from 0 to 7. An empty grid gives maxRow -1 and
                 ' writes no items.
-                If numRowFrom > 0 Then
-                    maxRow = maxRow - numRowFrom
+                If cutRow > 0 Then
+                    maxRow = maxRow - cutRow
                 End If
                 For r = 0 To maxRow
                     Dim uloz As Boolean = True
                     If numObjNaz > -1 Then
-                        ' Rows whose name object found no stock card keep Nothing in p2dAdr. VB
-                        ' compares Nothing equal to "", so those rows are left out of the package
-                        ' entirely.
-                        If p2dAdr(0, r) <> "" Then
+                        ' Rows whose name object found no stock card keep Nothing in p2dObjNaz.
+                        ' VB compares Nothing equal to "", so those rows are left out of the
+                        ' package entirely.
+                        If p2dObjNaz(0, r) <> "" Then
                             uloz = True
                         Else
                             uloz = False
@@ -318,7 +306,7 @@ Public Class AktualizujKarty
                         ' for the same card.
                         If numObjNaz > -1 Then
                             writer.WriteStartElement("ftr", "code", Nothing)
-                            writer.WriteValue(p2dAdr(0, r))
+                            writer.WriteValue(p2dObjNaz(0, r))
                             writer.WriteEndElement()
                         End If
 
@@ -354,10 +342,10 @@ Public Class AktualizujKarty
 
                         ' The supplier id is written only when the address combo text matched an
                         ' item (pocAdr > 0), and it is the same for every row.
-                        If UprObjNaz Then
+                        If dodavatel Then
                             writer.WriteStartElement("stk", "supplier", Nothing)
                             writer.WriteStartElement("typ", "id", Nothing)
-                            writer.WriteValue(numberUprObjNaz)
+                            writer.WriteValue(idDodavatel)
                             writer.WriteEndElement()
                             writer.WriteEndElement()
                         End If
@@ -392,10 +380,10 @@ Public Class AktualizujKarty
                             End If
                         End If
 
-                        If numberUprNazev > -1 Then
-                            If Not p2d(numberUprNazev, r) = "" Then
+                        If numberUprObjNazev > -1 Then
+                            If Not p2d(numberUprObjNazev, r) = "" Then
                                 writer.WriteStartElement("stk", "orderName", Nothing)
-                                writer.WriteValue(p2d(numberUprNazev, r))
+                                writer.WriteValue(p2d(numberUprObjNazev, r))
                                 writer.WriteEndElement()
                             End If
                         End If
@@ -737,8 +725,8 @@ Public Class AktualizujKarty
         param(24) = pocAdr
 
         If pocAdr > 0 Then
-            ' p2dAdresa columns 5, 4 and 3 go to indexes 28, 29 and 30 in that order, and
-            ' BGW1_DoWork reads them only by index.
+            ' BGW1_DoWork reads only index 25, the address's Pohoda id, which it sends as the
+            ' supplier.
             param(25) = hl.p2dAdresa(0, findAdr)
             param(26) = hl.p2dAdresa(1, findAdr)
             param(27) = hl.p2dAdresa(2, findAdr)
